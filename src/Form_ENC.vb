@@ -161,6 +161,11 @@ Public Class Form_ENC
         Form_About.Show()
     End Sub
     '################################################################################
+    Private Sub ToolStripMenuItem_Donate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Donate.Click
+        Dim url As String = "http://samplesoftware.example"
+        System.Diagnostics.Process.Start(url)
+    End Sub
+    '################################################################################
     Private Sub ToolStripMenuItem_Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Exit.Click
         PRV_Close = True 'enable form-closing
         Me.Close() 'close program
