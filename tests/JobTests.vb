@@ -57,9 +57,7 @@ Public Class JobTests
     '################################################################################
     <Fact>
     Public Sub CopiedBlock_OpensDecryptedMessage()
-        Dim my_Form As Form_ENC = Start("checkUpdate=N" & vbCrLf & "showHelp=N" & vbCrLf)
-        my_Form.TextBox_PWD.Text = "secret1"
-        my_Form.Button_Confirm_PWD.PerformClick()
+        Dim my_Form As Form_ENC = StartWatching("secret1")
         Clipboard.SetText("copied: " & fme_Encrypt("hello world", "secret1"))
         Assert.True(PumpUntil(Function() MyProject.Forms.Form_DECMSG.Visible))
         Assert.Equal("hello world", MyProject.Forms.Form_DECMSG.TextBox_DEC.Text)
@@ -74,9 +72,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub CopiedBlockNotBase64_IsRefusedAndWatchGoesOn()
-        Dim my_Form As Form_ENC = Start("checkUpdate=N" & vbCrLf & "showHelp=N" & vbCrLf)
-        my_Form.TextBox_PWD.Text = "secret1"
-        my_Form.Button_Confirm_PWD.PerformClick()
+        Dim my_Form As Form_ENC = StartWatching("secret1")
         Clipboard.SetText("<fme_encrypted_msg>not base64!</fme_encrypted_msg>")
         Assert.True(PumpUntil(Function() Answer.Shown = 1))
         Assert.True(PumpUntil(Function() my_Form.Timer_Watch.Enabled))
@@ -86,9 +82,7 @@ Public Class JobTests
     '################################################################################
     <Fact>
     Public Sub CopiedEncText_IsEncryptedAndWatchGoesOn()
-        Dim my_Form As Form_ENC = Start("checkUpdate=N" & vbCrLf & "showHelp=N" & vbCrLf)
-        my_Form.TextBox_PWD.Text = "secret1"
-        my_Form.Button_Confirm_PWD.PerformClick()
+        Dim my_Form As Form_ENC = StartWatching("secret1")
         Clipboard.SetText("hello world")
         PumpUntil(Function() False, 2)
         Assert.Equal("hello world", Clipboard.GetText())

@@ -21,6 +21,14 @@ Public MustInherit Class ProgramTest
         Return MyProject.Forms.Form_ENC
     End Function
 
+    ' Starts without update check or help, and confirms the password, which turns the clipboard watch on.
+    Protected Function StartWatching(ByVal my_PWD As String) As Form_ENC
+        Dim my_Form As Form_ENC = Start("checkUpdate=N" & vbCrLf & "showHelp=N" & vbCrLf)
+        my_Form.TextBox_PWD.Text = my_PWD
+        my_Form.Button_Confirm_PWD.PerformClick()
+        Return my_Form
+    End Function
+
     Protected Shared Function PumpUntil(ByVal my_Done As Func(Of Boolean), Optional ByVal my_Seconds As Integer = 5) As Boolean
         Dim my_End As Date = Now.AddSeconds(my_Seconds)
         While Not my_Done() And Now < my_End
