@@ -161,7 +161,7 @@ Public Class JobTests
         Dim my_Form As Form_ENC = Start("checkUpdate=N" & vbCrLf & "showHelp=N" & vbCrLf)
         my_Form.ToolStripMenuItem_About.PerformClick()
         Assert.True(MyProject.Forms.Form_About.Visible)
-        Assert.Equal("Free Message Encrypter v0.1", MyProject.Forms.Form_About.Label_Title.Text)
+        Assert.Equal(DAT_PrgName & " v0.1", MyProject.Forms.Form_About.Label_Title.Text)
     End Sub
 
     '################################################################################
