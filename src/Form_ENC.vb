@@ -23,7 +23,7 @@ Public Class Form_ENC
         '-------------------------------
         If Clipboard.ContainsText Then 'if there is text in clipboard...
             Clip_Text = Clipboard.GetText 'get the text
-            If InStr(Clip_Text, "<fme_encrypted_msg>") > 0 And InStr(Clip_Text, "</fme_encrypted_msg>") > 0 Then 'if the text contains the encoded encapsulation tags... (a message was encrypted)
+            If InStr(Clip_Text, "<fme_encrypted_msg>") > 0 AndAlso InStr(InStr(Clip_Text, "<fme_encrypted_msg>"), Clip_Text, "</fme_encrypted_msg>") > 0 Then 'if the text contains the encoded encapsulation tags... (a message was encrypted)
                 Clipboard.Clear() 'clear clipboard
                 Dim temp_ENC As String
                 Dim encMSG As String = ""
@@ -85,7 +85,7 @@ Public Class Form_ENC
     '################################################################################
     Private Sub Form_ENC_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '------------
-        If PRV_Close = False Then 'If user didn't ask to exit (via the system tray icon menu)
+        If PRV_Close = False And e.CloseReason = CloseReason.UserClosing Then 'If the user closes the window without asking to exit (via the system tray icon menu)
             e.Cancel = True 'don't allow to close the program
             Button_Confirm_PWD_Click(Nothing, Nothing)
         Else

@@ -44,7 +44,7 @@ Module Module_Encrypter
         If my_RemoveKey = True Then my_KeyAdded = True
 
         If IO.File.Exists(my_ConfigFile) = False Then
-            my_NewFile = my_Key & "=" & my_Value & vbNewLine
+            If my_RemoveKey = False Then my_NewFile = my_Key & "=" & my_Value & vbNewLine
         Else
             Dim objReader As New System.IO.StreamReader(my_ConfigFile, False)
             Do Until objReader.EndOfStream = True
@@ -203,6 +203,7 @@ Module Module_Encrypter
     Function encryptStringToBytes_AES(ByVal plainText As String, ByVal my_Key As String, ByVal my_IV As String) As Byte()
         Dim Key() As Byte = System.Text.Encoding.Default.GetBytes(Microsoft.VisualBasic.Left(my_Key & StrDup(32, "="), 32))
         Dim IV() As Byte = System.Text.Encoding.Default.GetBytes(Microsoft.VisualBasic.Left(my_IV & StrDup(16, "="), 16))
+        ReDim Preserve Key(31), IV(15) 'a character can take several bytes: keep 32 for the key, 16 for the IV
         If plainText Is Nothing OrElse plainText.Length <= 0 Then
             Throw New ArgumentNullException("plainText")
         End If
@@ -248,6 +249,7 @@ Module Module_Encrypter
     Function decryptStringFromBytes_AES(ByVal cipherText() As Byte, ByVal my_Key As String, ByVal my_IV As String) As String
         Dim Key() As Byte = System.Text.Encoding.Default.GetBytes(Microsoft.VisualBasic.Left(my_Key & StrDup(32, "="), 32))
         Dim IV() As Byte = System.Text.Encoding.Default.GetBytes(Microsoft.VisualBasic.Left(my_IV & StrDup(16, "="), 16))
+        ReDim Preserve Key(31), IV(15) 'a character can take several bytes: keep 32 for the key, 16 for the IV
 
         If cipherText Is Nothing OrElse cipherText.Length <= 0 Then
             Throw New ArgumentNullException("cipherText")

@@ -35,6 +35,10 @@ Public Class JobTests
         Assert.True(my_Form.Visible)
         Assert.Equal("secret1", DAT_ENC_Password)
         Assert.True(my_Form.Timer_Watch.Enabled)
+
+        Dim my_Shutdown As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+        GetType(Form).GetMethod("OnFormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(my_Form, {my_Shutdown})
+        Assert.False(my_Shutdown.Cancel)
     End Sub
 
     '################################################################################
@@ -68,6 +72,11 @@ Public Class JobTests
         Clipboard.SetText(fme_Encrypt("hello world", "secret1"))
         Assert.True(PumpUntil(Function() MyProject.Forms.Form_DECMSG.TextBox_DEC.Text <> "hello world"))
         Assert.Equal("Cannot decrypt message - wrong password", MyProject.Forms.Form_DECMSG.TextBox_DEC.Text)
+
+        my_Form.TextBox_PWD.Text = "pässwörd"
+        my_Form.Button_Confirm_PWD.PerformClick()
+        Clipboard.SetText(fme_Encrypt("hello world", "pässwörd"))
+        Assert.True(PumpUntil(Function() MyProject.Forms.Form_DECMSG.TextBox_DEC.Text = "hello world"))
     End Sub
 
     <Fact>
@@ -77,6 +86,11 @@ Public Class JobTests
         Assert.True(PumpUntil(Function() Answer.Shown = 1))
         Assert.True(PumpUntil(Function() my_Form.Timer_Watch.Enabled))
         Assert.Equal(0, Application.OpenForms.OfType(Of Form_DECMSG).Count)
+
+        Clipboard.SetText("</fme_encrypted_msg> <fme_encrypted_msg>")
+        PumpUntil(Function() False, 2)
+        Assert.Equal("</fme_encrypted_msg> <fme_encrypted_msg>", Clipboard.GetText())
+        Assert.True(my_Form.Timer_Watch.Enabled)
     End Sub
 
     '################################################################################
