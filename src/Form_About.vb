@@ -7,8 +7,7 @@ Public Class Form_About
         Label_C.Text = "(C) 2011 Sample Software Studio - http://samplesoftware.example"
     End Sub
     Private Sub Label_C_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label_C.Click
-        Dim url As String = "http://samplesoftware.example"
         ' Relies on shell execution, so the URL opens in the default browser.
-        System.Diagnostics.Process.Start(url)
+        System.Diagnostics.Process.Start("http://samplesoftware.example")
     End Sub
 End Class

@@ -162,8 +162,7 @@ Public Class Form_ENC
     End Sub
     '################################################################################
     Private Sub ToolStripMenuItem_Donate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Donate.Click
-        Dim url As String = "http://samplesoftware.example"
-        System.Diagnostics.Process.Start(url)
+        System.Diagnostics.Process.Start("http://samplesoftware.example")
     End Sub
     '################################################################################
     Private Sub ToolStripMenuItem_Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Exit.Click

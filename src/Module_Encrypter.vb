@@ -134,8 +134,7 @@ Module Module_Encrypter
                     my_NewVersion = Microsoft.VisualBasic.Left(my_NewVersion, InStr(my_NewVersion, "#") - 1)
                     If my_NewVersion <> DAT_Version Then
                         If MessageBox.Show("New version found!" & vbCrLf & vbCrLf & "Installed version: " & DAT_Version & " - available " & my_NewVersion & vbCrLf & vbCrLf & "Visit website?", DAT_PrgName, MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                            Dim my_UpdateSite As String = "http://updates.example"
-                            System.Diagnostics.Process.Start(my_UpdateSite)
+                            System.Diagnostics.Process.Start("http://updates.example")
                             Return True
                         Else
                             Return True
